@@ -364,7 +364,7 @@ Public Class Form1
                 sum = (hx / Mgcount) * (Mgcount - kensuu)
 
                 '時間を座標へ
-                p = wid / 288 * ((dive Mod s) \ 100 * 12 + (dive Mod s) Mod 100 / 5)   'その日から経過した"時分"を5分単位に直し、更にそれを座標に変換
+                p = wid / 288 * (((dive Mod s) \ 100) * 12 + ((dive Mod s) Mod 100) / 5)   'その日から経過した"時分"を5分単位に直し、更にそれを座標に変換
                 g.DrawLine(pn, p, sum, p, hx)
             End If
         Next
