@@ -141,7 +141,7 @@ Public Class Form1
 
         OpenFileDialog1.Filter = "*.mdb|*.mdb"
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            MdbLogPathName = OpenFileDialog1.FileName
+            MdbLogPathName = OpenFileDialog1.FileName.Replace(IO.Path.DirectorySeparatorChar, "\")
             Dim filedir As String
             Dim filename As String
             filedir = MdbLogPathName.Substring(0, MdbLogPathName.LastIndexOf("\"))
@@ -155,7 +155,7 @@ Public Class Form1
             'ファイルチェックとファイル名設定
             If MdbFileCheck() Then
                 '読み込んだファイルの日付を反映
-                DateTimePicker1.Text = CStr(current_day)
+                DateTimePicker1.Value = current_day
                 'Grapf初期データ作成
                 Count()
                 'Graph描画
