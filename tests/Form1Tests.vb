@@ -1,23 +1,10 @@
 Public Class Form1Tests
-    Implements IDisposable
-
-    Private ReadOnly d As New Dialogs
-    Private f As Form1
+    Inherits FormTest
 
     Private ReadOnly LanHeader As String = "Count, IP, tcp/udp, in/out, (host name)"
     Private ReadOnly Lan1 As String = "2, 192.168.0.1, t, o, (pc1)(AA-BB-CC-DD-EE-01)"
     Private ReadOnly Lan2 As String = "1, 192.168.0.2, u, i, ()(AA-BB-CC-DD-EE-02)"
     Private ReadOnly Wan1 As String = "2, 8.8.8.8, 80, t, o, (dns.google*)"
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.Dispose()
-        d.Dispose()
-    End Sub
-
-    Private Sub Start()
-        f = New Form1
-        f.Show()
-    End Sub
 
     Private Sub AggregateAtNoon()
         f.TextBox3.Text = "12:00"
@@ -62,7 +49,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub PickingADateLoadsThatDayAndDrawsItsBuckets()
-        f = DayForm1()
+        StartOnDay()
         Assert.Equal("日付：" & CStr(Day), f.Label2.Text)
         Assert.Equal(Docs & "\SyslogReceive2\SyslogReceive2_20240315.mdb", f.TextBox2.Text)
         Assert.Equal(New Dictionary(Of Integer, Integer) From {{150100, 1}, {151200, 3}}, Buckets(f))
@@ -73,7 +60,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub AMissingOrWrongLogFileLeavesNoDataAndAMissingHostFileLeavesNoHostNames()
-        f = DayForm1(withHostFile:=False)
+        StartOnDay(withHostFile:=False)
         Assert.Equal({"Logファイルを読み込めません", "Hostファイルを読み込めません"}, d.Messages)
         Assert.Equal("日付：" & CStr(Day), f.Label2.Text)
         AggregateAtNoon()
@@ -109,7 +96,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ClickingTheGraphSetsTheStartTimeMarksItAndAggregates()
-        f = DayForm1()
+        StartOnDay()
         Dim x As Integer = f.PictureBox1.Width \ 2
         ClickOn(f.PictureBox1, x)
         Assert.Matches("^(11:5[89]|12:0)$", f.TextBox3.Text)
@@ -121,7 +108,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub AggregatingListsTheWindowsLanAndWanSidesLargestFirst()
-        f = DayForm1()
+        StartOnDay()
         AggregateAtNoon()
         Assert.Equal({LanHeader, Lan1, Lan2}, Items(f.ListBox1))
         Assert.Equal({"Count, IP, port, tcp/udp, in/out, (host name)", Wan1, "1, 1.1.1.1, 53, u, i, ()"}, Items(f.ListBox2))
@@ -137,7 +124,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ALanLineShowsItsRowsByWanAddressAndPort()
-        f = DayForm1()
+        StartOnDay()
         AggregateAtNoon()
         f.ListBox1.SelectedIndex = 1
         ClickOn(f.ListBox1)
@@ -146,7 +133,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub AWanLineShowsItsRowsByLanAddress()
-        f = DayForm1()
+        StartOnDay()
         AggregateAtNoon()
         f.ListBox2.SelectedIndex = 1
         ClickOn(f.ListBox2)
@@ -155,7 +142,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub BuildingAConditionWritesItsFragmentAndRecountsTheGraph()
-        f = DayForm1()
+        StartOnDay()
         f.CheckBox1.Checked = True
         f.ComboBox2.Text = "in_ip" : f.ComboBox1.Text = "=" : f.TextBox5.Text = "192.168.0.2"
         f.ComboBox4.Text = "out_port" : f.ComboBox3.Text = "=" : f.TextBox6.Text = "53"
@@ -180,7 +167,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub TheConditionAppliesToTheGraphAndTheAggregateWhileChecked()
-        f = DayForm1()
+        StartOnDay()
         f.TextBox9.Text = "tcp_udp = 'u'"
         f.CheckBox1.Checked = True
         Assert.Equal(New Dictionary(Of Integer, Integer) From {{151200, 1}}, Buckets(f))
@@ -192,7 +179,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ThePanelButtonShowsTheGridAndHidingItDropsTheCondition()
-        f = DayForm1()
+        StartOnDay()
         f.Button4.PerformClick()
         Assert.True(f.DataGridView1.Visible)
         Assert.Equal({"<<", "250"}, {f.Button4.Text, f.TableLayoutPanel2.ColumnStyles(1).Width.ToString})
@@ -210,7 +197,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ResizingRedrawsBothGraphsAtTheNewSize()
-        f = DayForm1()
+        StartOnDay()
         ClickOn(f.PictureBox1, f.PictureBox1.Width \ 2)
         Dim before As Integer = f.PictureBox1.Width
         f.Width += 200

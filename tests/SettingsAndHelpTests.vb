@@ -1,18 +1,5 @@
 Public Class SettingsAndHelpTests
-    Implements IDisposable
-
-    Private ReadOnly d As New Dialogs
-    Private f As Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.Dispose()
-        d.Dispose()
-    End Sub
-
-    Private Sub Start()
-        f = New Form1
-        f.Show()
-    End Sub
+    Inherits FormTest
 
     <Fact>
     Public Sub TheSettingsDialogSavesFiveLinesThatTheNextStartUses()

@@ -34,6 +34,32 @@ Public Class Dialogs
     End Sub
 End Class
 
+'A test through the program's forms: the dialogs they open are answered, and Form1 is closed after
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Protected ReadOnly d As New Dialogs
+    Protected f As Form1
+
+    Protected Sub Start()
+        f = New Form1
+        f.Show()
+    End Sub
+
+    'Form1 showing the test day, its files in the default MDB folder
+    Protected Sub StartOnDay(Optional withHostFile As Boolean = True)
+        Clean()
+        MakeDay(MdbFolder, "SyslogReceive2", Day, withHostFile)
+        Start()
+        f.DateTimePicker1.Value = Day
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If f IsNot Nothing Then f.Dispose()
+        d.Dispose()
+    End Sub
+End Class
+
 Public Module TestHelpers
 
     'The home folder of the test run: a temporary one (README)
@@ -86,16 +112,6 @@ Public Module TestHelpers
             MakeMdb(folder & "/" & parent & "Hostname" & d.ToString("_yyyyMMdd") & ".mdb", False, HostRows.Select(Function(r) "INSERT INTO " & r))
         End If
     End Sub
-
-    'Form1 showing the test day, its files in the default MDB folder
-    Public Function DayForm1(Optional withHostFile As Boolean = True) As Form1
-        Clean()
-        MakeDay(MdbFolder, "SyslogReceive2", Day, withHostFile)
-        Dim f As New Form1
-        f.Show()
-        f.DateTimePicker1.Value = Day
-        Return f
-    End Function
 
     'Five-minute buckets (DDHHMM) and their counts, as the graph is drawn from them
     Public Function Buckets(f As Form1) As Dictionary(Of Integer, Integer)

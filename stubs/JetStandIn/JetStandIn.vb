@@ -144,7 +144,7 @@ Public Class JetCommand
     End Function
 
     'Jet's integer division "\" becomes SQLite's "/" (its operands are integers); quoted text stays
-    Friend Shared Function SqliteText(jetText As String) As String
+    Private Shared Function SqliteText(jetText As String) As String
         Dim parts() As String = jetText.Split("'"c)
         For i As Integer = 0 To parts.Length - 1 Step 2
             parts(i) = parts(i).Replace("\", "/")
