@@ -738,6 +738,9 @@ Public Class Form1
         Else
             '初期状態
             GrpDt = New DataTable
+            ' No day is loaded now. As in Form1_Load, a time of day makes current_day match no
+            ' picked date, so the day loaded before loads again when it is picked.
+            current_day = Now
             'Graph描画
             GraphDrow()
             '日付表示

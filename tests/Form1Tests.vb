@@ -76,6 +76,10 @@ Public Class Form1Tests
         f.DateTimePicker1.Value = Day.AddDays(2)
         Assert.Equal("Logファイルを読み込めません", d.Messages.Last)
         Assert.Equal("データファイルが読み込まれていません", f.Label2.Text)
+
+        'The day loaded before no longer counts as loaded
+        f.DateTimePicker1.Value = Day
+        Assert.Equal(2, Buckets(f).Count)
     End Sub
 
     <Fact>
