@@ -372,7 +372,11 @@ Public Class Form1
         g.DrawString(Mgcount.ToString, fs, Brushes.Black, 0, 0)
 
         g.Dispose()
+        fs.Dispose()
+        pn.Dispose()
+        Dim old As Image = PictureBox1.Image
         PictureBox1.Image = bmp
+        If old IsNot Nothing Then old.Dispose()
         'ReCTangle影対策
         PictureBox1.Invalidate()
 
@@ -439,7 +443,9 @@ Public Class Form1
 
 
         g.Dispose()
+        Dim old As Image = PictureBox2.Image
         PictureBox2.Image = bmp
+        If old IsNot Nothing Then old.Dispose()
         'ReCTangle影対策
         PictureBox2.Invalidate()
 
