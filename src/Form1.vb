@@ -61,7 +61,7 @@ Public Class Form1
                 Try
                     ' A missing line converts to 0 and is ignored. Text that is not a number is
                     ' logged, and the default span of 5 stays.
-                    If CInt(ws) > 0 AndAlso CInt(ws) > 0 Then
+                    If CInt(ws) > 0 Then
                         SearchInterval = CInt(ws)
                         TextBox4.Text = SearchInterval.ToString
                     End If
