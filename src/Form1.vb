@@ -594,7 +594,7 @@ Public Class Form1
             Dim rowA As DataRow
             Dim i As Integer
             Dim keyA(2) As Object
-            Dim ipstr As String
+            Dim hostname As String
             Dim macadr As String
             Dim ipa As String
 
@@ -635,14 +635,14 @@ Public Class Form1
             ListBox1.Items.Add("Count, IP, tcp/udp, in/out, (host name)")
             For i = 0 To dvA.Count - 1
                 ipa = InttoIP(dvA(i)("in_ip"))
-                macadr = GetHostName(dvA(i)("in_ip"))
-                ipstr = GetMacAddress(dvA(i)("in_ip"))
+                hostname = GetHostName(dvA(i)("in_ip"))
+                macadr = GetMacAddress(dvA(i)("in_ip"))
                 vstr = dvA(i)("count").ToString + ", " _
                      + ipa + ", " _
                      + dvA(i)("tcp_udp").ToString + ", " _
                      + dvA(i)("in_out").ToString + ", " _
-                     + "(" + macadr + ")" _
-                     + "(" + ipstr + ")"
+                     + "(" + hostname + ")" _
+                     + "(" + macadr + ")"
                 ListBox1.Items.Add(vstr)
             Next
 
@@ -653,7 +653,6 @@ Public Class Form1
             Dim colB1 As DataColumn
             Dim colB2 As DataColumn
             Dim colB3 As DataColumn
-            Dim colB4 As DataColumn
             Dim rowB As DataRow
             Dim keyB(2) As Object
             Dim port As Integer
@@ -662,7 +661,7 @@ Public Class Form1
             colB1 = dtB.Columns.Add("out_ip", System.Type.GetType("System.Int32"))
             colB2 = dtB.Columns.Add("tcp_udp", System.Type.GetType("System.Char"))
             colB3 = dtB.Columns.Add("in_out", System.Type.GetType("System.Char"))
-            colB4 = dtB.Columns.Add("out_port", System.Type.GetType("System.Int32"))
+            dtB.Columns.Add("out_port", System.Type.GetType("System.Int32"))
             dtB.Columns.Add("count", System.Type.GetType("System.Int32"))
 
             ' out_port is not part of the key, so each group keeps the port of the first row seen
@@ -697,13 +696,13 @@ Public Class Form1
                 ' Ports are stored shifted by -32768, so a stored -32688 shows as 80. Button3
                 ' applies the reverse shift.
                 port = (dvA(i)("out_port") + 32768)
-                macadr = GetHostName(dvA(i)("out_ip"))
+                hostname = GetHostName(dvA(i)("out_ip"))
                 vstr = dvA(i)("count").ToString + ", " _
                      + ipa + ", " _
                      + port.ToString + ", " _
                      + dvA(i)("tcp_udp").ToString + ", " _
                      + dvA(i)("in_out").ToString + ", " _
-                     + "(" + macadr + ")"
+                     + "(" + hostname + ")"
                 ListBox2.Items.Add(vstr)
             Next
 
