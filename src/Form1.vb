@@ -289,7 +289,7 @@ Public Class Form1
     Private Sub GraphDrow()
 
         Dim w As Integer
-        Dim dive As Integer
+        Dim bucket As Integer
         Dim s As Integer
         Dim e As Integer
         Dim kensuu As Integer
@@ -297,7 +297,7 @@ Public Class Form1
         Dim fs As Font
         fs = New Font("MS UI Gothic", 15)
         Dim h As Integer
-        Dim Mgcount As Integer
+        Dim maxcount As Integer
         Dim g As Graphics
         Dim bmp As Bitmap
 
@@ -312,7 +312,7 @@ Public Class Form1
         Dim pp As Single
         Dim p As Single
         Dim hx As Single
-        Dim sum As Single
+        Dim bartop As Single
 
         '目盛
         wid = w
@@ -336,18 +336,18 @@ Public Class Form1
         g.DrawLine(Pens.Black, 0, hx, wid, hx)
 
         'グラフの内容
-        Mgcount = 0
+        maxcount = 0
         ' s and e bound the DDHHMM buckets of current_day. Buckets with any other day number are
         ' skipped in both loops.
         s = current_day.Day * 10000
         e = current_day.Day * 10000 + 9999
 
         For i As Integer = 0 To GrpDt.Rows.Count - 1
-            ' Mgcount becomes the largest bucket of the day and sets the vertical scale. With no
+            ' maxcount becomes the largest bucket of the day and sets the vertical scale. With no
             ' rows for the day it stays 0 and the next loop draws nothing.
-            If Mgcount < GrpDt.Rows(i)("kensuu") Then
+            If maxcount < GrpDt.Rows(i)("kensuu") Then
                 If GrpDt.Rows(i)(1) >= s And GrpDt.Rows(i)(1) < e Then
-                    Mgcount = CInt(GrpDt.Rows(i)("kensuu"))
+                    maxcount = CInt(GrpDt.Rows(i)("kensuu"))
                 End If
             End If
         Next
@@ -355,21 +355,21 @@ Public Class Form1
         Dim pn As New Pen(Color.Blue, 3)
 
         For i As Integer = 0 To GrpDt.Rows.Count - 1
-            dive = CInt(GrpDt.Rows(i)(1))
-            If dive >= s And dive <= e Then
+            bucket = CInt(GrpDt.Rows(i)(1))
+            If bucket >= s And bucket <= e Then
                 '件数を座標へ
                 kensuu = CInt(GrpDt.Rows(i)("kensuu"))
                 ' This is the top of the bar: the largest bucket reaches y=0, and a count of zero
                 ' stays on the baseline hx.
-                sum = (hx / Mgcount) * (Mgcount - kensuu)
+                bartop = (hx / maxcount) * (maxcount - kensuu)
 
                 '時間を座標へ
-                p = wid / 288 * (((dive Mod s) \ 100) * 12 + ((dive Mod s) Mod 100) / 5)   'その日から経過した"時分"を5分単位に直し、更にそれを座標に変換
-                g.DrawLine(pn, p, sum, p, hx)
+                p = wid / 288 * (((bucket Mod s) \ 100) * 12 + ((bucket Mod s) Mod 100) / 5)   'その日から経過した"時分"を5分単位に直し、更にそれを座標に変換
+                g.DrawLine(pn, p, bartop, p, hx)
             End If
         Next
 
-        g.DrawString(Mgcount.ToString, fs, Brushes.Black, 0, 0)
+        g.DrawString(maxcount.ToString, fs, Brushes.Black, 0, 0)
 
         g.Dispose()
         fs.Dispose()
