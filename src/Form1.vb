@@ -854,7 +854,7 @@ Public Class Form1
         ' Regroups the ShortDt rows of one ListBox1 line by label, lan, out_ip and out_port,
         ' largest count first.
         Dim Moistr As String
-        Dim gags() As String
+        Dim fields() As String
         Dim Gsw As Stopwatch
         Dim sswstr As String
         Dim drA() As DataRow
@@ -873,16 +873,16 @@ Public Class Form1
         Dim port As Integer
 
         ' Fields follow the line built in Aggregate: 1 is the IP, 2 is tcp_udp, 3 is in_out.
-        gags = sstr.Split(",")
+        fields = sstr.Split(",")
         Moistr = ""
-        If gags.Length > 3 Then
+        If fields.Length > 3 Then
             Gsw = New Stopwatch
             Gsw.Start()
             sswstr = ""
             Try
                 'in_ip, tcp-udp,  in-out でグルーピングされたデータの元データ
                 'ここでは列Aとしている
-                drA = ShortDt.Select("in_ip = " + IPtoInt(gags(1)).ToString + " AND tcp_udp = '" + gags(2).ToString.Trim + "' AND in_out = '" + gags(3).ToString.Trim + "'")
+                drA = ShortDt.Select("in_ip = " + IPtoInt(fields(1)).ToString + " AND tcp_udp = '" + fields(2).Trim + "' AND in_out = '" + fields(3).Trim + "'")
 
                 dtA = New DataTable
                 colA1 = dtA.Columns.Add("label", System.Type.GetType("System.Char"))
@@ -915,9 +915,6 @@ Public Class Form1
                 dvA = New DataView(dtA)
                 dvA.Sort = "count DESC"
                 sswstr = sswstr & "3:" & Gsw.ElapsedMilliseconds.ToString + ", "
-                wstr2 = ""
-                dtA = New DataTable
-                Moistr = Moistr + wstr2
                 Moistr = Moistr & "Count, IP, port, label, lan, (host name)" & "_"
                 For i = 0 To dvA.Count - 1
                     ipa = InttoIP(dvA(i)("out_ip"))
@@ -958,7 +955,7 @@ Public Class Form1
     Private Function MoreInfoAggregateOut(ByVal sstr As String) As String
         ' Regroups the ShortDt rows of one ListBox2 line by label, lan and in_ip.
         Dim Moistr As String
-        Dim gags() As String
+        Dim fields() As String
         Dim Gsw As Stopwatch
         Dim sswstr As String
         Dim drA() As DataRow
@@ -975,16 +972,16 @@ Public Class Form1
         Dim ipa As String
 
         ' ListBox2 lines carry the port in field 2, so tcp_udp and in_out are fields 3 and 4.
-        gags = sstr.Split(",")
+        fields = sstr.Split(",")
         Moistr = ""
-        If gags.Length > 4 Then
+        If fields.Length > 4 Then
             Gsw = New Stopwatch
             sswstr = ""
             Gsw.Start()
             Try
                 'out_ip, tcp-udp,  in-out でグルーピングされたデータの元データ
                 'ここでは列Aとしている
-                drA = ShortDt.Select("out_ip = " + IPtoInt(gags(1)).ToString + " AND tcp_udp = '" + gags(3).ToString.Trim + "' AND in_out = '" + gags(4).ToString.Trim + "'")
+                drA = ShortDt.Select("out_ip = " + IPtoInt(fields(1)).ToString + " AND tcp_udp = '" + fields(3).Trim + "' AND in_out = '" + fields(4).Trim + "'")
 
                 dtA = New DataTable
                 colA1 = dtA.Columns.Add("label", System.Type.GetType("System.Char"))
@@ -1013,8 +1010,6 @@ Public Class Form1
                 dvA = New DataView(dtA)
                 dvA.Sort = "count DESC"
                 sswstr = sswstr & "3:" & Gsw.ElapsedMilliseconds.ToString + ", "
-                wstr2 = ""
-                Moistr = Moistr + wstr2
                 Moistr = Moistr & "Count, IP, label, lan, (host name)" & "_"
                 For i = 0 To dvA.Count - 1
                     ipa = InttoIP(dvA(i)("in_ip"))
