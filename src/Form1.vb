@@ -212,7 +212,7 @@ Public Class Form1
         If match.Success Then
             Try
                 Dim wstr As String
-                wstr = match.Value.ToString
+                wstr = match.Value
                 current_day = CDate(wstr.Substring(0, 4) + "/" _
                                   + wstr.Substring(4, 2) + "/" _
                                   + wstr.Substring(6, 2))
@@ -714,7 +714,6 @@ Public Class Form1
 
     Private Sub DateTimePicker1_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePicker1.ValueChanged
 
-        Dim fn As String
         Dim sd As DateTime
         sd = CDate(DateTimePicker1.Text)
 
@@ -727,9 +726,7 @@ Public Class Form1
 
         ' Expected names inside MdbPath are ParentProductName_yyyyMMdd.mdb and
         ' ParentProductNameHostname_yyyyMMdd.mdb.
-        fn = MdbPath & "\" & ParentProductName & sd.ToString("_yyyyMMdd") & ".mdb"
-
-        MdbLogPathName = fn
+        MdbLogPathName = MdbPath & "\" & ParentProductName & sd.ToString("_yyyyMMdd") & ".mdb"
         MdbHostPathName = MdbPath & "\" & ParentProductName & "Hostname" & sd.ToString("_yyyyMMdd") & ".mdb"
 
         'ファイルチェックとファイル名設定
@@ -846,7 +843,6 @@ Public Class Form1
             ' breaks.
             TextBox1.Text = TextBox1.Text + MoreInfoAggregateIn(ListBox1.SelectedItem.ToString).Replace("_", vbCrLf)
         End If
-        Exit Sub
     End Sub
 
     '【listbox1】の詳細データの取得
@@ -948,7 +944,6 @@ Public Class Form1
             TextBox1.Text = ListBox2.SelectedItem() + vbCrLf
             TextBox1.Text = TextBox1.Text + MoreInfoAggregateOut(ListBox2.SelectedItem.ToString).Replace("_", vbCrLf)
         End If
-        Exit Sub
     End Sub
 
     '【listbox2】の詳細データの取得
@@ -1060,7 +1055,6 @@ Public Class Form1
                         Exit Sub
                     End If
                     wb = IPtoInt(TBJAr(ib).Text)
-                    pad = ""
                 ElseIf CBIAr(ib).Text = "in_port" Or CBIAr(ib).Text = "out_port" Then
                     Try
                         ' Ports are matched in stored form, so 80 becomes -32688.
@@ -1069,7 +1063,6 @@ Public Class Form1
                         MsgBox("ポート番号が不正です")
                         Exit Sub
                     End Try
-                    pad = ""
                 Else
                     pad = "'"
                 End If
