@@ -508,7 +508,7 @@ Public Class Form1
         ' A window that runs past midnight is cut at DD235959 of the start day. For example, 23:50
         ' plus 30 minutes still ends on the start day.
         If endate.Day <> sedate.Day Then
-            ee = sedate.Day * 1000000 + 230000 + 5900 + 59
+            ee = sedate.Day * 1000000 + 235959
         Else
             ee = endate.Day * 1000000 + endate.Hour * 10000 + endate.Minute * 100
         End If
